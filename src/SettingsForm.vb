@@ -1,0 +1,26 @@
+Public Class SettingsForm
+    Private Sub LoadMySettingsFromFile()
+        SettingsHelper.ReadApplicationSettingsFromFile()
+        SettingsHelper.ReadUserSettingsFromFile()
+
+        ' Assigned after both sections are read, so the grid shows the values just taken from the
+        ' file.
+        PropertyGridSettings.SelectedObject = My.Settings
+    End Sub
+
+    Private Sub Settings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        LoadMySettingsFromFile()
+    End Sub
+
+
+    Private Sub EditToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles EditToolStripMenuItem.Click
+        SettingsHelper.OpenConfigFile()
+    End Sub
+
+    ''' <summary>
+    ''' This item is captioned Reload, so it re-reads the file rather than opening it.
+    ''' </summary>
+    Private Sub OpenConfigFileToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OpenConfigFileToolStripMenuItem.Click
+        LoadMySettingsFromFile()
+    End Sub
+End Class
