@@ -3,9 +3,10 @@ Public Class SettingsForm
         SettingsHelper.ReadApplicationSettingsFromFile()
         SettingsHelper.ReadUserSettingsFromFile()
 
-        ' Assigned after both sections are read, so the grid shows the values just taken from the
-        ' file.
+        ' Assigned after both sections are read, and refreshed since Mono ignores the same object
+        ' assigned again, so the grid shows the values just taken from the file.
         PropertyGridSettings.SelectedObject = My.Settings
+        PropertyGridSettings.Refresh()
     End Sub
 
     Private Sub Settings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

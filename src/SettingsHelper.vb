@@ -86,7 +86,11 @@ Module SettingsHelper
 
     Public Sub OpenConfigFile()
         Try
-            Process.Start(GetConfigFilePath)
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                Process.Start("xdg-open", """" & GetConfigFilePath() & """")
+            Else
+                Process.Start(GetConfigFilePath)
+            End If
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
