@@ -4,8 +4,9 @@ Imports System.IO
 
 Module SettingsHelper
     Private Function GetConfig() As Configuration
-        ' The configuration belonging to the executable named after the assembly.
-        Dim config As Configuration = ConfigurationManager.OpenExeConfiguration(My.Application.Info.AssemblyName & ".exe")
+        ' The configuration belonging to the executable named after the assembly, in the program's
+        ' own folder whatever the working folder is.
+        Dim config As Configuration = ConfigurationManager.OpenExeConfiguration(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, My.Application.Info.AssemblyName & ".exe"))
         If config Is Nothing Then
             Throw New Exception("Cannot open configuration file!")
         Else

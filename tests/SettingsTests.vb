@@ -87,6 +87,14 @@ Public Class SettingsTests
     <Fact>
     Public Sub ConfigFileIsTheOneBesideTheProgramAndMustExist()
         Assert.Equal(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "AppConfig.exe.config"), configPath)
+        ' Started from another folder, as from a shortcut, it still opens the file beside the program.
+        Dim oldDirectory = Environment.CurrentDirectory
+        Environment.CurrentDirectory = Path.GetTempPath()
+        Try
+            Assert.Equal(configPath, SettingsHelper.GetConfigFilePath())
+        Finally
+            Environment.CurrentDirectory = oldDirectory
+        End Try
         SettingsHelper.AssertConfigFile()
         File.Delete(configPath)
         Assert.Equal("Config file is not found!", Assert.Throws(Of Exception)(Sub() SettingsHelper.AssertConfigFile()).Message)
