@@ -25,7 +25,7 @@ Partial Class SettingsForm
         Me.PropertyGridSettings = New System.Windows.Forms.PropertyGrid()
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.FileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.OpenConfigFileToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReloadToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.EditToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
@@ -49,16 +49,16 @@ Partial Class SettingsForm
         '
         'FileToolStripMenuItem
         '
-        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.EditToolStripMenuItem, Me.OpenConfigFileToolStripMenuItem})
+        Me.FileToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.EditToolStripMenuItem, Me.ReloadToolStripMenuItem})
         Me.FileToolStripMenuItem.Name = "FileToolStripMenuItem"
         Me.FileToolStripMenuItem.Size = New System.Drawing.Size(44, 24)
         Me.FileToolStripMenuItem.Text = "File"
         '
-        'OpenConfigFileToolStripMenuItem
+        'ReloadToolStripMenuItem
         '
-        Me.OpenConfigFileToolStripMenuItem.Name = "OpenConfigFileToolStripMenuItem"
-        Me.OpenConfigFileToolStripMenuItem.Size = New System.Drawing.Size(152, 24)
-        Me.OpenConfigFileToolStripMenuItem.Text = "Reload"
+        Me.ReloadToolStripMenuItem.Name = "ReloadToolStripMenuItem"
+        Me.ReloadToolStripMenuItem.Size = New System.Drawing.Size(152, 24)
+        Me.ReloadToolStripMenuItem.Text = "Reload"
         '
         'EditToolStripMenuItem
         '
@@ -85,7 +85,7 @@ Partial Class SettingsForm
     Friend WithEvents PropertyGridSettings As System.Windows.Forms.PropertyGrid
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
     Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents OpenConfigFileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReloadToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents EditToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
 End Class

@@ -18,10 +18,7 @@ Public Class SettingsForm
         SettingsHelper.OpenConfigFile()
     End Sub
 
-    ''' <summary>
-    ''' This item is captioned Reload, so it re-reads the file rather than opening it.
-    ''' </summary>
-    Private Sub OpenConfigFileToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles OpenConfigFileToolStripMenuItem.Click
+    Private Sub ReloadToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReloadToolStripMenuItem.Click
         LoadMySettingsFromFile()
     End Sub
 End Class

@@ -53,7 +53,7 @@ Public Class SettingsTests
         Using form As New SettingsForm
             form.Show()
             RewriteConfig(">25<", ">42<", "255,128,0", "Blue", "<string>first.txt</string>", "", "second.txt", "third.txt")
-            form.OpenConfigFileToolStripMenuItem.PerformClick()
+            form.ReloadToolStripMenuItem.PerformClick()
         End Using
         Assert.Equal(42, My.Settings.MaxItems)
         Assert.Equal(Color.Blue, My.Settings.BackColor)
