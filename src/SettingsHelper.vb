@@ -40,10 +40,8 @@ Module SettingsHelper
                 oSetting.Clear()
 
                 Dim arrayOfString As Xml.XmlNodeList = el.Value.ValueXml.SelectNodes("ArrayOfString/string")
-                Dim smallstring As String
                 For i = 0 To arrayOfString.Count - 1
-                    smallstring = arrayOfString.Item(i).InnerText
-                    oSetting.Add(smallstring)
+                    oSetting.Add(arrayOfString.Item(i).InnerText)
                 Next
 
             ElseIf typ.Name = "Color" Then
